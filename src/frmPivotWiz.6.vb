@@ -109,8 +109,7 @@ Partial Public Class frmPivotWiz
             ' third entry (index 2) writes to column 2.
             .cbxColumns.Items.Add("(New Column)")
             .cbxColumns.SelectedIndex = 0 ' "(New Column)" runs textbox.validate
-            ' CommentColN is zero based; sheet cells start at 1.
-            .tNewColName.Text = AxSpreadsheet1.ActiveSheet.Cells(1, CommentColN + 1).Text ' Also runs .validate
+            .tNewColName.Text = AxSpreadsheet1.ActiveSheet.Cells(1, CommentColN).Text ' Also runs .validate
             .tNewColName.Enabled = True
             For i As Integer = 1 To xls1.ActiveSheet.UsedRange.Columns.Count
                 .cbxColumns.Items.Add(xls1.ActiveSheet.Cells(1, i).Text)
@@ -124,7 +123,7 @@ Partial Public Class frmPivotWiz
                     toCol = xls1.ActiveSheet.UsedRange.Columns.Count + 1
                     MakeNewCol = True
                     ' A blank name falls back to the pivot's comment header.
-                    NewColName = IIf(.tNewColName.Text = "", AxSpreadsheet1.ActiveSheet.Cells(1, CommentColN + 1).Text, .tNewColName.Text)
+                    NewColName = IIf(.tNewColName.Text = "", AxSpreadsheet1.ActiveSheet.Cells(1, CommentColN).Text, .tNewColName.Text)
                 Else
                     toCol = .cbxColumns.SelectedIndex
                     MakeNewCol = False
