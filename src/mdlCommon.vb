@@ -175,7 +175,10 @@ Module mdlCommon
                 For c = 1 To PrintWs.UsedRange.Columns.Count
                     If Not PrintWs.Columns(c).Hidden Then
                         w = PrintWs.Columns(c).ColumnWidth * 8
-                        e.Graphics.DrawString(PrintWs.Cells(PrintRow, c).Text, fnt, Brushes.Black, x, y)
+                        ' Moved there first: Mono's printer graphics place DrawString's point in points, not in 1/100 inch.
+                        e.Graphics.TranslateTransform(x, y)
+                        e.Graphics.DrawString(PrintWs.Cells(PrintRow, c).Text, fnt, Brushes.Black, 0, 0)
+                        e.Graphics.ResetTransform()
                         x += w
                     End If
                 Next
