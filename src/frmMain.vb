@@ -122,5 +122,6 @@ Public Class frmMain
         f.xls1 = AxSpreadsheet1
         f.xls2 = AxSpreadsheet2
         f.ShowDialog()
+        f.Dispose()
     End Sub
 End Class

@@ -18,9 +18,8 @@ Public Class frmNames
     ''' <returns>True if Value is already in the list, otherwise False</returns>
     ''' <remarks></remarks>
     Private Function InList2(ByVal What As String) As Boolean
-        ' Null or empty input returns the default False, so blank values are never reported as
-        ' present.
-        If String.IsNullOrEmpty(What) Then Exit Function
+        ' Nothing returns the default False.
+        If What Is Nothing Then Exit Function
         Dim Res As Boolean = True
         Dim r As Integer = 0
         Dim c As Integer = dbg2.RowCount
@@ -212,7 +211,7 @@ Public Class frmNames
         Dim xr As Integer = xls2.ActiveSheet.UsedRange.Rows.Count
         Dim r As Integer
 
-        If TopCol < 0 Or xr < 2 Then Exit Sub
+        If TopCol < 1 Or xr < 2 Then Exit Sub
 
         ProgressBar1.Maximum = xr
         ProgressBar1.Visible = True

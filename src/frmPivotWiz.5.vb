@@ -41,7 +41,6 @@ Partial Public Class frmPivotWiz
         bLoadNextGroup = BuildGroups(Groups)
         ' Group rows start at row 2; row 1 is left for the titles.
         r = 1
-        bLoadNextGroup = True
 
         ProgressBar1.Maximum = Groups.Count
         ProgressBar1.Value = 0
@@ -88,7 +87,7 @@ Partial Public Class frmPivotWiz
                     ' The zero check keeps the Double division from giving Infinity or NaN. For
                     ' example, bt1 = 200 and bt2 = 250 gives "125%".
                     If mCGR.flag = 3 And bt1 <> 0 Then     ' Calculate only for matching groups!
-                        AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = String.Format(bt2 / bt1 * 100, "0.##") & "%"
+                        AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = Format(bt2 / bt1 * 100, "0.##") & "%"
                     Else
                         AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = "N/A"
                     End If

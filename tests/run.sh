@@ -4,6 +4,7 @@ set -uo pipefail
 cd "$(dirname "$0")/.."
 dotnet build tests/Reconciliation.Tests.vbproj -nologo -v q || { echo "0 passed, 1 failed"; exit 1; }
 runner=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console" -path '*tools/net48/xunit.console.exe' | head -n 1)
+rm -f tests/bin/results.xml
 export MONO_IOMAP=all
 mkdir -p "$HOME/Desktop"  # Mono's file dialogs start there
 xvfb-run -a -n $((200 + RANDOM % 500)) -s "-screen 0 1280x1024x24" mono "$runner" tests/bin/Debug/net48/Reconciliation.Tests.dll -parallel none -noshadow -xml tests/bin/results.xml "$@"
