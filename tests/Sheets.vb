@@ -36,6 +36,10 @@ Public Module Sheets
         Dim main = UI.MyForm(Of frmMain)()
         Dim f1 = MakeFile("sheet1", sheet1), f2 = MakeFile("sheet2", sheet2)
         UI.Run(Sub()
+                   ' A window a failed test left open would change what this test sees.
+                   For Each f In Application.OpenForms.Cast(Of Form).Where(Function(o) o IsNot main).ToArray()
+                       f.Close()
+                   Next
                    main.Show()
                    main.rbViewAll.Checked = True
                End Sub)
