@@ -84,7 +84,7 @@ Public Class frmMain
         If c < 1 Then Exit Sub
         If pbCurrentPB IsNot Nothing Then
             pbCurrentPB.Value = 0
-            pbCurrentPB.Maximum = rows
+            pbCurrentPB.Maximum = rows - 1
         End If
         xls.ScreenUpdating = False
         For r As Integer = 2 To rows
@@ -123,5 +123,7 @@ Public Class frmMain
         f.xls2 = AxSpreadsheet2
         f.ShowDialog()
         f.Dispose()
+        ' The tool may have changed the sheets.
+        BuildValues()
     End Sub
 End Class
