@@ -9,6 +9,20 @@ Public Class MainTests
         Return UI.Run(Function() Enumerable.Range(2, x.ActiveSheet.UsedRange.Rows.Count - 1).Where(Function(r) Not x.ActiveSheet.Rows(r).Hidden).ToArray())
     End Function
 
+    ' Job 1: the application shows the splash screen with its image, then the main window.
+    <Fact>
+    Public Sub StartsWithSplashThenMainWindow()
+        Dim app = GetType(frmMain).Assembly.GetType("Reconciliation.My.MyProject").GetProperty("Application", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        Dim flags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        UI.Run(Sub()
+                   app.GetType().GetMethod("OnCreateSplashScreen", flags).Invoke(app, Nothing)
+                   app.GetType().GetMethod("OnCreateMainForm", flags).Invoke(app, Nothing)
+               End Sub)
+        Assert.IsType(Of frmSplashScreen)(app.SplashScreen)
+        Assert.NotNull(app.SplashScreen.BackgroundImage)
+        Assert.Same(UI.MyForm(Of frmMain)(), app.ApplicationContext.MainForm)
+    End Sub
+
     <Fact>
     Public Sub LoadsBothSheetsWithColumnsAndRowCounts()
         Dim main = UI.Run(Function() New frmMain)
