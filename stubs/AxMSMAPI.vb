@@ -1,7 +1,5 @@
 ' Stand-in for the MAPI mail controls (AxMSMAPI): a plain replacement of the mail system; Send writes the
 ' message and a copy of its attachment to an outbox folder (RECONCILIATION_OUTBOX, default <temp>/outbox).
-Imports System.ComponentModel
-Imports System.IO
 
 Namespace AxMSMAPI
 

@@ -1,8 +1,6 @@
 ' Stand-in for the Office Web Components spreadsheet control (AxOWC11/OWC11): a small working replacement,
 ' a plain Control (an ActiveX host does not work under Mono) showing the active sheet of its workbook
 ' (the OWC11 model) in a virtual-mode DataGridView that is rebuilt lazily after model changes.
-Imports System.ComponentModel
-Imports System.Globalization
 
 Namespace AxOWC11
 

@@ -2,8 +2,6 @@
 ' that reads and writes workbooks as XML Spreadsheet 2003 whatever the file format code (so saved .xls
 ' files hold XML Spreadsheet, which Excel opens). It shares the workbook model and XML code of the
 ' spreadsheet control stand-in (OWC11.Workbook).
-Imports System.IO
-Imports System.Runtime.InteropServices
 
 Namespace Excel
 

@@ -1,8 +1,6 @@
 ' Stand-in for the Office Web Components spreadsheet model (OWC11): a small working replacement of its
 ' workbook, sheets and ranges, kept in memory and read/written as XML Spreadsheet 2003. Shared by the
 ' AxOWC11 control and the Excel stand-in.
-Imports System.Globalization
-Imports System.IO
 
 Namespace OWC11
 

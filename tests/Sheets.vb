@@ -1,5 +1,3 @@
-Imports System.Globalization
-
 ''' <summary>
 ''' Small sheets made in a test: written as XML Spreadsheet files and loaded through the main
 ''' window's Open buttons, as a user loads them.

@@ -1,8 +1,5 @@
 ' Test harness: one STA UI thread with a message loop (My.Forms instances are per thread); answers for the modal
 ' dialogs an action opens: UI.Expect(UI.Msg(MsgBoxResult.Yes), UI.File(path)) : UI.Run(Sub() ...); grid gestures.
-Imports System.Reflection
-Imports System.Runtime.ExceptionServices
-Imports System.Threading
 
 Public NotInheritable Class UI
     Public Shared Timeout As TimeSpan = TimeSpan.FromSeconds(60)
