@@ -127,6 +127,7 @@ Public Class SaveTests
         Dim file = Target("log.xls"), log = UI.MyForm(Of frmNameLog)()
         UI.Run(Sub()
                    log.Show()
+                   log.AxSpreadsheet1.ActiveSheet.UsedRange.Clear()
                    log.AxSpreadsheet1.ActiveSheet.Cells(1, 1).Value = "Acme"
                    log.AxSpreadsheet1.ActiveSheet.Cells(1, 2).Value = "ACME Ltd"
                End Sub)
