@@ -33,7 +33,6 @@ Namespace AxMSMAPI
         Public Property OcxState As AxHost.State
         Public Property SessionID As Integer
         Public Property RecipAddress As String = ""
-        Public Property RecipDisplayName As String = ""
         Public Property MsgSubject As String = ""
         Public Property MsgNoteText As String = ""
         Public Property AttachmentPathName As String = ""
@@ -48,7 +47,7 @@ Namespace AxMSMAPI
 
         ' Starts a new message.
         Public Sub Compose()
-            RecipAddress = "" : RecipDisplayName = "" : MsgSubject = "" : MsgNoteText = "" : AttachmentPathName = ""
+            RecipAddress = "" : MsgSubject = "" : MsgNoteText = "" : AttachmentPathName = ""
         End Sub
 
         Public Sub Send(Optional vDialog As Object = Nothing)

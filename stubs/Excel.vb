@@ -7,7 +7,7 @@ Namespace Excel
 
     <ProgId("Excel.Application")>
     Public Class Application
-        Public DisplayAlerts As Boolean, Visible As Boolean
+        Public DisplayAlerts As Boolean
         Public ReadOnly Workbooks As New Workbooks
 
         Public Sub Quit()
