@@ -290,9 +290,10 @@ Public Class frmNames
 
     ''' <summary>
     ''' k selects spreadsheet 1 or 2. bSilent skips the confirmation. bForBoth skips refilling the
-    ''' grids so the caller refills them once after both updates.
+    ''' grids so the caller refills them once after both updates. Returns True when the sheet was
+    ''' updated.
     ''' </summary>
-    Private Sub UpdateSpreadsheet(ByVal k As Integer, ByVal bSilent As Boolean, ByVal bForBoth As Boolean)
+    Private Function UpdateSpreadsheet(ByVal k As Integer, ByVal bSilent As Boolean, ByVal bForBoth As Boolean) As Boolean
         Dim rCol As Integer
         Dim cbx As ComboBox
         Dim dbg As DataGridView
@@ -311,24 +312,24 @@ Public Class frmNames
             xls = xls2
         End If
 
-        If cbx.SelectedIndex < 0 Then Exit Sub
+        If cbx.SelectedIndex < 0 Then Exit Function
 
         ReDim v(dbg.RowCount - 1, 2)
 
         c = BuildValuesToUpdate(dbg, v)
         If c = 0 Then
             MsgBox("No data to update")
-            Exit Sub
+            Exit Function
         End If
 
         If Not bSilent Then
             If k = 1 Then
                 If MsgBox("All data in both grids in the current window will be updated." & vbNewLine & vbNewLine & "Do you want to countinue?", MsgBoxStyle.YesNo, "Replace Names") <> MsgBoxResult.Yes Then
-                    Exit Sub
+                    Exit Function
                 End If
             ElseIf k = 2 Then
                 If MsgBox("All data in the grid will be updated." & vbNewLine & vbNewLine & "Do you want to countinue?", MsgBoxStyle.YesNo, "Replace Names") <> MsgBoxResult.Yes Then
-                    Exit Sub
+                    Exit Function
                 End If
             End If
         End If
@@ -355,14 +356,15 @@ Public Class frmNames
 
         End If
 
-    End Sub
+        Return True
+    End Function
 
     Private Sub bUpdateBoth_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles bUpdateBoth.Click
         ' The log is cleared once so both updates write into the same sheet.
         ClearLog()
-        UpdateSpreadsheet(1, False, True)
-        ' Runs silently because the spreadsheet 1 prompt already covered both grids.
-        UpdateSpreadsheet(2, True, True)
+        ' Runs silently because the spreadsheet 1 prompt already covered both grids, and only if
+        ' spreadsheet 1 was updated.
+        If UpdateSpreadsheet(1, False, True) Then UpdateSpreadsheet(2, True, True)
 
         FillGrid1()
 

@@ -222,7 +222,7 @@ Partial Public Class frmPivotWiz
             .Cells(1, 1).Value = tGroupTitle1.Text
             .Columns(2).ColumnWidth = xls1.ActiveSheet.Columns(cbxValue1.SelectedIndex + 1).ColumnWidth
             .Cells(1, 2).Value = tValueTitle1.Text
-            .Columns(3).ColumnWidth = xls1.ActiveSheet.Columns(cbxValue2.SelectedIndex + 1).ColumnWidth
+            .Columns(3).ColumnWidth = xls2.ActiveSheet.Columns(cbxValue2.SelectedIndex + 1).ColumnWidth
             .Cells(1, 3).Value = tValueTitle2.Text
 
             ' Optional columns are packed from column 4, so their positions shift. Example: with

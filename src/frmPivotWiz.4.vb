@@ -245,7 +245,7 @@ Partial Public Class frmPivotWiz
             LastRow = xls2.ActiveSheet.UsedRange.Rows.Count
         End If
 
-        Str2 = IIf(What1 = "<EMPTY>", "", What1)
+        Str2 = IIf(What1 = "", "<EMPTY>", What1)
         cnt = 0
         sum = 0
         rr = 2

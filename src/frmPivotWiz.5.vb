@@ -58,8 +58,8 @@ Partial Public Class frmPivotWiz
 
             If bLoadNextGroup Then
                 AxSpreadsheet1.ActiveSheet.Cells(r + 1, 1).Value = mCGR.name
-                If mCGR.flag = 1 Or mCGR.flag = 3 Then CmnString = IIf(bPercentage, String.Format(bt1, "0.##"), String.Format(bt1, "#"))
-                If mCGR.flag = 2 Or mCGR.flag = 3 Then AName = IIf(bPercentage, String.Format(bt2, "0.##"), String.Format(bt2, "#"))
+                If mCGR.flag = 1 Or mCGR.flag = 3 Then CmnString = IIf(bPercentage, Format(bt1, "0.##"), String.Format(bt1, "#"))
+                If mCGR.flag = 2 Or mCGR.flag = 3 Then AName = IIf(bPercentage, Format(bt2, "0.##"), String.Format(bt2, "#"))
                 ' -4152 is the Excel right-alignment constant, so the numbers line up.
                 AxSpreadsheet1.ActiveSheet.Cells(r + 1, 2).HorizontalAlignment = -4152
                 AxSpreadsheet1.ActiveSheet.Cells(r + 1, 3).HorizontalAlignment = -4152
@@ -75,7 +75,7 @@ Partial Public Class frmPivotWiz
                 If flDifference.Checked Then
                     AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).HorizontalAlignment = -4152
                     If mCGR.flag = 3 Then     ' Calculate only for matching groups!
-                        AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = IIf(bPercentage, String.Format(bt2 - bt1, "0.##"), String.Format(bt2 - bt1, "#"))
+                        AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = IIf(bPercentage, Format(bt2 - bt1, "0.##"), String.Format(bt2 - bt1, "#"))
                     Else
                         AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = "N/A"
                     End If

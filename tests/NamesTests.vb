@@ -128,6 +128,10 @@ Public Class NamesTests
                  Update(f.bUpdate2, UI.Msg(MsgBoxResult.No))
                  Assert.Equal({"All data in the grid will be updated." & vbCrLf & vbCrLf & "Do you want to countinue?"}, UI.Messages)
                  Assert.Equal({"", "Cargo Inc", ""}, Col(f.dbg2, 2))
+                 Type(f.dbg1, "4", "Four")
+                 UI.Messages.Clear()
+                 Update(f.bUpdateBoth, UI.Msg(MsgBoxResult.No))                ' No covers both sheets
+                 Assert.Equal({"All data in both grids in the current window will be updated." & vbCrLf & vbCrLf & "Do you want to countinue?"}, UI.Messages)
              End Sub)
         Assert.Equal(Sheet2, Rows(main.AxSpreadsheet2))
         Assert.False(bPvtRebuildRequest1 Or bPvtRebuildRequest2)

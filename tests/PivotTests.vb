@@ -289,10 +289,10 @@ Public Class PivotTests
 
     <Fact>
     Public Sub InvalidNumbersAreIgnoredAsZeroOrStopTheBuildWithTheirPlace()
-        Dim w = Wizard({"Client|Amount", "Acme|10", "Acme|abc", "Bolt|5"}, {"Customer|Invoiced", "ACME|12", "Bolt|oops", "Bolt|5"})
+        Dim w = Wizard({"Client|Amount", "Acme|10.456", "Acme|abc", "Bolt|5"}, {"Customer|Invoiced", "ACME|12", "Bolt|oops", "Bolt|5"})
         Build(w)
         Assert.Empty(UI.Messages)
-        Assert.Equal({"Client|Amount|Invoiced|DIFFERENCE|PERCENTAGE|COMMENT", "Acme|10|12|2|120%|Overpaid", "Bolt|5|5|0|100%|Paid"}, Rows(w.AxSpreadsheet1))
+        Assert.Equal({"Client|Amount|Invoiced|DIFFERENCE|PERCENTAGE|COMMENT", "Acme|10.46|12|1.54|114.77%|Overpaid", "Bolt|5|5|0|100%|Paid"}, Rows(w.AxSpreadsheet1))
         UI.Run(Sub() w.rbError.Checked = True)
         Build(w)
         Assert.Equal({"Spreadsheet1: Row 3, Column Amount" & vbCrLf & "Invalid Numeric Value." & vbCrLf & "The process has been stopped."}, UI.Messages)
