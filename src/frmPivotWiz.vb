@@ -40,6 +40,8 @@ Partial Public Class frmPivotWiz
 #End Region
 #End Region
 
+#Region " Windows Form Designer generated code "
+
     ''' <summary>
     ''' InitializeComponent must run first, because it creates the controls declared below and any
     ''' use of them before that finds Nothing.
@@ -142,5 +144,7 @@ Partial Public Class frmPivotWiz
     Friend WithEvents cbxTotal1 As System.Windows.Forms.ComboBox
     Friend WithEvents bCopyComments As System.Windows.Forms.Button
     Friend WithEvents bUpdateSettings As System.Windows.Forms.Button
+
+#End Region
 
 End Class
