@@ -229,7 +229,7 @@ Partial Public Class frmPivotWiz
         Dim Val1 As Double
         Dim cnt As Integer
         Dim sum As Double
-        Dim ge As Boolean
+        Dim bBlank As Boolean
         Dim Str1 As String
         Dim Str2 As String
 
@@ -253,8 +253,8 @@ Partial Public Class frmPivotWiz
         Do While rr <= LastRow And CopyAllowed
             Str1 = xl.ActiveSheet.Cells(rr, PivotCol2).Text.Trim.ToUpper
             ' Text starting with a NUL character is treated as blank.
-            ge = String.IsNullOrEmpty(Str1) OrElse Str1(0) = ChrW(0)
-            If ge Then
+            bBlank = String.IsNullOrEmpty(Str1) OrElse Str1(0) = ChrW(0)
+            If bBlank Then
                 Str1 = ""
             Else
                 Str1 = Str1.Trim

@@ -2,15 +2,15 @@ Partial Public Class frmPivotWiz
     Inherits System.Windows.Forms.Form
 
     Private Sub bBuild_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bBuild.Click
-        Dim bt1, bt2 As Double
+        Dim Total1, Total2 As Double
         Dim bPercentage As Boolean = (cbxFunction.SelectedIndex = 0)
         Dim r1ColN As Integer
-        Dim mCGR As CGroupRecord
+        Dim GroupRecord As CGroupRecord
         Dim r As Integer
-        Dim CmnString, AName As String
+        Dim CmnString, Total2Text As String
         Dim bLoadNextGroup As Boolean
 
-        Dim tmpRng As Object
+        Dim NewSheet As Object
         Dim ShNo As Integer
 
         If bPvtRebuildRequest1 Or bPvtRebuildRequest2 Then
@@ -24,7 +24,7 @@ Partial Public Class frmPivotWiz
 
         ' Add the new sheet before deleting the others, since a workbook cannot lose its last
         ' sheet.
-        tmpRng = Me.AxSpreadsheet1.Sheets.Add
+        NewSheet = Me.AxSpreadsheet1.Sheets.Add
         ShNo = AxSpreadsheet1.Sheets.Count
         ' Delete from the highest index down so the lower indexes stay valid while sheets are
         ' removed.
@@ -32,8 +32,8 @@ Partial Public Class frmPivotWiz
             AxSpreadsheet1.Worksheets(ShNo).Delete()
             ShNo = ShNo - 1
         Loop
-        tmpRng.Name = "Pivot Table"
-        tmpRng.Activate()
+        NewSheet.Name = "Pivot Table"
+        NewSheet.Activate()
 
         InitTitles()
 
@@ -46,27 +46,27 @@ Partial Public Class frmPivotWiz
         ProgressBar1.Value = 0
 
         Do While r <= Groups.Count And bLoadNextGroup
-            mCGR = Groups.Item(r)
+            GroupRecord = Groups.Item(r)
 
             CmnString = "N/A"
-            AName = "N/A"
+            Total2Text = "N/A"
 
-            ' bt1 and bt2 are not reset between groups. They are only read under the same flag
+            ' Total1 and Total2 are not reset between groups. They are only read under the same flag
             ' test that just set them, or under flag 3, where both were set.
-            If mCGR.flag = 1 Or mCGR.flag = 3 Then bt1 = mCGR.tot1
-            If bLoadNextGroup And (mCGR.flag = 2 Or mCGR.flag = 3) Then bt2 = mCGR.tot2
+            If GroupRecord.flag = 1 Or GroupRecord.flag = 3 Then Total1 = GroupRecord.tot1
+            If bLoadNextGroup And (GroupRecord.flag = 2 Or GroupRecord.flag = 3) Then Total2 = GroupRecord.tot2
 
             If bLoadNextGroup Then
-                AxSpreadsheet1.ActiveSheet.Cells(r + 1, 1).Value = mCGR.name
-                If mCGR.flag = 1 Or mCGR.flag = 3 Then CmnString = IIf(bPercentage, Format(bt1, "0.##"), String.Format(bt1, "#"))
-                If mCGR.flag = 2 Or mCGR.flag = 3 Then AName = IIf(bPercentage, Format(bt2, "0.##"), String.Format(bt2, "#"))
+                AxSpreadsheet1.ActiveSheet.Cells(r + 1, 1).Value = GroupRecord.name
+                If GroupRecord.flag = 1 Or GroupRecord.flag = 3 Then CmnString = IIf(bPercentage, Format(Total1, "0.##"), String.Format(Total1, "#"))
+                If GroupRecord.flag = 2 Or GroupRecord.flag = 3 Then Total2Text = IIf(bPercentage, Format(Total2, "0.##"), String.Format(Total2, "#"))
                 ' -4152 is the Excel right-alignment constant, so the numbers line up.
                 AxSpreadsheet1.ActiveSheet.Cells(r + 1, 2).HorizontalAlignment = -4152
                 AxSpreadsheet1.ActiveSheet.Cells(r + 1, 3).HorizontalAlignment = -4152
                 AxSpreadsheet1.ActiveSheet.Cells(r + 1, 2).Value = CmnString
-                AxSpreadsheet1.ActiveSheet.Cells(r + 1, 3).Value = AName
-                If mCGR.clr1 <> DefaultGroupColor Then AxSpreadsheet1.ActiveSheet.Cells(r + 1, 2).Interior.Color = RGB(mCGR.clr1.R, mCGR.clr1.G, mCGR.clr1.B)
-                If mCGR.clr2 <> DefaultGroupColor Then AxSpreadsheet1.ActiveSheet.Cells(r + 1, 3).Interior.Color = RGB(mCGR.clr2.R, mCGR.clr2.G, mCGR.clr2.B)
+                AxSpreadsheet1.ActiveSheet.Cells(r + 1, 3).Value = Total2Text
+                If GroupRecord.clr1 <> DefaultGroupColor Then AxSpreadsheet1.ActiveSheet.Cells(r + 1, 2).Interior.Color = RGB(GroupRecord.clr1.R, GroupRecord.clr1.G, GroupRecord.clr1.B)
+                If GroupRecord.clr2 <> DefaultGroupColor Then AxSpreadsheet1.ActiveSheet.Cells(r + 1, 3).Interior.Color = RGB(GroupRecord.clr2.R, GroupRecord.clr2.G, GroupRecord.clr2.B)
 
 
                 ' Column 1 holds the name and columns 2 and 3 hold the two totals. Difference and
@@ -74,8 +74,8 @@ Partial Public Class frmPivotWiz
                 r1ColN = 4
                 If flDifference.Checked Then
                     AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).HorizontalAlignment = -4152
-                    If mCGR.flag = 3 Then     ' Calculate only for matching groups!
-                        AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = IIf(bPercentage, Format(bt2 - bt1, "0.##"), String.Format(bt2 - bt1, "#"))
+                    If GroupRecord.flag = 3 Then     ' Calculate only for matching groups!
+                        AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = IIf(bPercentage, Format(Total2 - Total1, "0.##"), String.Format(Total2 - Total1, "#"))
                     Else
                         AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = "N/A"
                     End If
@@ -85,9 +85,9 @@ Partial Public Class frmPivotWiz
                 If flPercentage.Checked Then
                     AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).HorizontalAlignment = -4152
                     ' The zero check keeps the Double division from giving Infinity or NaN. For
-                    ' example, bt1 = 200 and bt2 = 250 gives "125%".
-                    If mCGR.flag = 3 And bt1 <> 0 Then     ' Calculate only for matching groups!
-                        AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = Format(bt2 / bt1 * 100, "0.##") & "%"
+                    ' example, Total1 = 200 and Total2 = 250 gives "125%".
+                    If GroupRecord.flag = 3 And Total1 <> 0 Then     ' Calculate only for matching groups!
+                        AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = Format(Total2 / Total1 * 100, "0.##") & "%"
                     Else
                         AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = "N/A"
                     End If
@@ -98,10 +98,10 @@ Partial Public Class frmPivotWiz
                 ' column after the optional numeric columns.
                 CommentColN = r1ColN
                 If flComment.Checked Then
-                    If mCGR.flag = 3 Then     ' Calculate only for matching groups!
-                        If bt2 - bt1 > 0 Then
+                    If GroupRecord.flag = 3 Then     ' Calculate only for matching groups!
+                        If Total2 - Total1 > 0 Then
                             AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = tCommentPos.Text
-                        ElseIf bt2 - bt1 < 0 Then
+                        ElseIf Total2 - Total1 < 0 Then
                             AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = tCommentNeg.Text
                         Else
                             AxSpreadsheet1.ActiveSheet.Cells(r + 1, r1ColN).Value = tCommentZero.Text
@@ -112,10 +112,10 @@ Partial Public Class frmPivotWiz
                 End If
 
                 CmnString = ""
-                If mCGR.multi1 Then
+                If GroupRecord.multi1 Then
                     CmnString = "Multiple conditions met for Column B"
-                    If mCGR.multi2 Then CmnString = CmnString & " and Column C"
-                ElseIf mCGR.multi2 Then
+                    If GroupRecord.multi2 Then CmnString = CmnString & " and Column C"
+                ElseIf GroupRecord.multi2 Then
                     CmnString = "Multiple conditions met for Column C"
                 End If
 
@@ -217,8 +217,8 @@ Partial Public Class frmPivotWiz
         ProgressBar2.Visible = True
         Dim r As Integer
         Dim bOk As Boolean
-        Dim g As System.Drawing.Color
-        Dim isP As Boolean
+        Dim clrLineColor As System.Drawing.Color
+        Dim bMultiple As Boolean
         ' "<EMPTY>" matches blank cells. The match ignores case and surrounding spaces.
         Dim w As String = IIf(What1 = "<EMPTY>", "", What1)
         w = w.ToUpper
@@ -228,12 +228,12 @@ Partial Public Class frmPivotWiz
         For r = 2 To xls.ActiveSheet.UsedRange.Rows.Count
             ProgressBar2.Value = ProgressBar2.Value + 1
             bOk = (xls.ActiveSheet.Cells(r, cg).Text.Trim.ToUpper = w)
-            Dim bII As Boolean = False
-            ' The Else belongs to the inner If, so bII stays False when the group does not match.
-            If bOk Then If SNo = 1 Then bII = ToInclude1(r, g, isP) Else bII = ToInclude2(r, g, isP)
+            Dim bIncluded As Boolean = False
+            ' The Else belongs to the inner If, so bIncluded stays False when the group does not match.
+            If bOk Then If SNo = 1 Then bIncluded = ToInclude1(r, clrLineColor, bMultiple) Else bIncluded = ToInclude2(r, clrLineColor, bMultiple)
             ' Rows that are already hidden stay hidden, so this filter can only narrow what is
             ' shown.
-            If Not xls.ActiveSheet.Rows(r).Hidden Then xls.ActiveSheet.Rows(r).Hidden = Not (bOk And bII)
+            If Not xls.ActiveSheet.Rows(r).Hidden Then xls.ActiveSheet.Rows(r).Hidden = Not (bOk And bIncluded)
             rn = rn + IIf(xls.ActiveSheet.Rows(r).Hidden, 0, 1)
         Next
         ProgressBar2.Visible = False
@@ -242,9 +242,8 @@ Partial Public Class frmPivotWiz
     End Sub
 
     Private Sub AxSpreadsheet1_DblClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxSpreadsheet1.DblClick
-        Dim FVal As String
         Dim i As Integer
-        Dim bt As String
+        Dim GroupName As String
 
         ProgressBar2.Value = 0
         ProgressBar2.Maximum = Groups.Count
@@ -253,11 +252,9 @@ Partial Public Class frmPivotWiz
             i = .Selection.Row
             ' Ignore double-clicks outside the used range.
             If i < 1 Or i > .ActiveSheet.UsedRange.Rows.Count Then Exit Sub
-            bt = .ActiveSheet.Cells(i, 1).Text
+            GroupName = .ActiveSheet.Cells(i, 1).Text
         End With
 
-        FVal = UCase(bt)
-        If FVal = "" Then FVal = "<EMPTY>"
         xlColList1.SelectedIndex = cbxGroup1.SelectedIndex
         xlColList2.SelectedIndex = cbxGroup2.SelectedIndex
 
@@ -272,10 +269,10 @@ Partial Public Class frmPivotWiz
             bListIsBuilt = True
         End If
         ProgressBar2.Visible = False
-        If bt.Length < 1 Then
+        If GroupName.Length < 1 Then
             i = 0
         Else
-            i = frmMain.cbxValues.FindStringExact(bt)
+            i = frmMain.cbxValues.FindStringExact(GroupName)
         End If
         pbCurrentPB = ProgressBar2  ' Set global Progress Bar Variable.
 
@@ -292,8 +289,8 @@ Partial Public Class frmPivotWiz
 
         pbCurrentPB = Nothing       ' Remove global Progress Bar Variable.
         ' Combo indexes start at 0 and sheet columns start at 1.
-        FilterWindow1(xls1, cbxGroup1.SelectedIndex + 1, bt, 1)
-        FilterWindow1(xls2, cbxGroup2.SelectedIndex + 1, bt, 2)
+        FilterWindow1(xls1, cbxGroup1.SelectedIndex + 1, GroupName, 1)
+        FilterWindow1(xls2, cbxGroup2.SelectedIndex + 1, GroupName, 2)
         frmMain.Activate()
     End Sub
 
@@ -320,7 +317,7 @@ Partial Public Class frmPivotWiz
 
     Private Sub frmPivotWiz_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
         Dim h1 As Integer
-        h1 = CInt(Int(GroupBox3.Height / 2))
+        h1 = GroupBox3.Height \ 2
         Label18.Top = h1 + 9
         cbxFilter2.Top = h1 + 6
         lvValues1.Height = h1 - 32
@@ -335,11 +332,9 @@ Partial Public Class frmPivotWiz
     End Sub
 
     Private Sub cbxFilter2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbxFilter2.SelectedIndexChanged
-        Dim boj1 As System.Windows.Forms.ListViewItem
-        Dim iColIdx As Integer
+        Dim l As System.Windows.Forms.ListViewItem
         Dim iCBIdx As Integer
         Dim c2 As Integer
-        Dim c2min As Integer
         Dim c2max As Integer
 
         lvValues2.Items.Clear()
@@ -347,15 +342,14 @@ Partial Public Class frmPivotWiz
         iCBIdx = cbxFilter2.SelectedIndex + 1
         c2max = ValList2(iCBIdx).Count
         For c2 = 1 To c2max
-            boj1 = lvValues2.Items.Add(ValList2(iCBIdx).Item(c2).val)
-            boj1.Checked = ValList2(iCBIdx).Item(c2).checked
-            boj1.BackColor = ValList2(iCBIdx).Item(c2).clr
+            l = lvValues2.Items.Add(ValList2(iCBIdx).Item(c2).val)
+            l.Checked = ValList2(iCBIdx).Item(c2).checked
+            l.BackColor = ValList2(iCBIdx).Item(c2).clr
         Next
     End Sub
 
     Private Sub bCheckAll1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bCheckAll1.Click
         Dim c1 As Integer
-        Dim iColIdx As Integer
         Dim iCBIdx As Integer
 
         iCBIdx = cbxFilter1.SelectedIndex + 1

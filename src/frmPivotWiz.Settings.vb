@@ -60,7 +60,7 @@ Partial Public Class frmPivotWiz
                     CV.checked = True
                     CV.val = sValue
                     CV.clr = DefaultGroupColor
-                    ValList2(i).Add(CV, sValue, Nothing, Nothing)
+                    ValList2(i).Add(CV, sValue)
                 End If
                 frmProgress.ProgressBar1.Value += 1
             Next
