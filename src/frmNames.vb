@@ -140,11 +140,11 @@ Public Class frmNames
     End Sub
 
     Private Sub FillGrid1()
-        Dim ec As mdlCommon.CChecked
+        Dim CV As mdlCommon.CChecked
         Dim NewRow As DataRow
         Dim TopCol As Integer
         Dim r As Integer
-        Dim m As String
+        Dim sKey As String
         Dim s As String
 
         If cbxCol1.SelectedIndex < 0 Then Exit Sub
@@ -167,19 +167,19 @@ Public Class frmNames
             ProgressBar1.Value = r
             If Not xls1.ActiveSheet.Rows(r).Hidden Then
                 s = xls1.ActiveSheet.Cells(r, TopCol).Text
-                m = s
+                sKey = s
 
                 ' Empty cells are keyed as "<EMPTY>" so they are listed once, while the stored
                 ' value keeps the empty text.
-                If m = "" Then m = "<EMPTY>"
+                If sKey = "" Then sKey = "<EMPTY>"
 
                 ' Collection keys ignore case, so "Smith" and "SMITH" collapse into one row
                 ' spelled as first seen.
-                If Not ValList1(TopCol).Contains(m) Then
-                    ec = New mdlCommon.CChecked
-                    ec.checked = True
-                    ec.val = s
-                    ValList1(TopCol).Add(ec, m)
+                If Not ValList1(TopCol).Contains(sKey) Then
+                    CV = New mdlCommon.CChecked
+                    CV.checked = True
+                    CV.val = s
+                    ValList1(TopCol).Add(CV, sKey)
 
                     ' Each distinct value gets a new group ID, which FillGrid2 copies onto its
                     ' matches.
@@ -208,18 +208,18 @@ Public Class frmNames
     Private Sub FillGrid2(ByVal iGroupID As Integer, ByVal sWhat As String)
         Dim NewRow As DataRow
         Dim TopCol As Integer = cbxCol2.SelectedIndex + 1
-        Dim xr As Integer = xls2.ActiveSheet.UsedRange.Rows.Count
+        Dim LastRow As Integer = xls2.ActiveSheet.UsedRange.Rows.Count
         Dim r As Integer
 
-        If TopCol < 1 Or xr < 2 Then Exit Sub
+        If TopCol < 1 Or LastRow < 2 Then Exit Sub
 
-        ProgressBar1.Maximum = xr
+        ProgressBar1.Maximum = LastRow
         ProgressBar1.Visible = True
 
         ' Cleared on every search so grid 2 shows only matches for the current value.
         rs2.Clear()
 
-        For r = 2 To xr
+        For r = 2 To LastRow
             ProgressBar1.Value = r
             If Not xls2.ActiveSheet.Rows(r).Hidden Then
                 Dim s As String = xls2.ActiveSheet.Cells(r, TopCol).Text
@@ -289,11 +289,11 @@ Public Class frmNames
     End Sub
 
     ''' <summary>
-    ''' k selects spreadsheet 1 or 2. bSilent skips the confirmation. bForBoth skips refilling the
+    ''' SheetNo selects spreadsheet 1 or 2. bSilent skips the confirmation. bForBoth skips refilling the
     ''' grids so the caller refills them once after both updates. Returns True when the sheet was
     ''' updated.
     ''' </summary>
-    Private Function UpdateSpreadsheet(ByVal k As Integer, ByVal bSilent As Boolean, ByVal bForBoth As Boolean) As Boolean
+    Private Function UpdateSpreadsheet(ByVal SheetNo As Integer, ByVal bSilent As Boolean, ByVal bForBoth As Boolean) As Boolean
         Dim rCol As Integer
         Dim cbx As ComboBox
         Dim dbg As DataGridView
@@ -302,7 +302,7 @@ Public Class frmNames
         Dim r As Integer
         Dim v(,) As String
 
-        If k = 1 Then
+        If SheetNo = 1 Then
             cbx = cbxCol1
             dbg = dbg1
             xls = xls1
@@ -323,11 +323,11 @@ Public Class frmNames
         End If
 
         If Not bSilent Then
-            If k = 1 Then
+            If SheetNo = 1 Then
                 If MsgBox("All data in both grids in the current window will be updated." & vbNewLine & vbNewLine & "Do you want to countinue?", MsgBoxStyle.YesNo, "Replace Names") <> MsgBoxResult.Yes Then
                     Exit Function
                 End If
-            ElseIf k = 2 Then
+            ElseIf SheetNo = 2 Then
                 If MsgBox("All data in the grid will be updated." & vbNewLine & vbNewLine & "Do you want to countinue?", MsgBoxStyle.YesNo, "Replace Names") <> MsgBoxResult.Yes Then
                     Exit Function
                 End If
@@ -338,14 +338,14 @@ Public Class frmNames
 
         ' Log columns 1-2 hold spreadsheet 1 old/new values and columns 3-4 hold spreadsheet 2.
         ' Rows start at 2 below the headers, so c = 3 fills rows 2 to 4.
-        rCol = IIf(k = 1, 1, 3)
+        rCol = IIf(SheetNo = 1, 1, 3)
         For r = 1 To c
             frmNameLog.AxSpreadsheet1.ActiveSheet.Cells(r + 1, rCol).Value = v(r - 1, 2)
             frmNameLog.AxSpreadsheet1.ActiveSheet.Cells(r + 1, rCol + 1).Value = v(r - 1, 1)
         Next
 
         If Not bForBoth Then
-            If k = 1 Then
+            If SheetNo = 1 Then
                 ' Grid 1 is refilled first so grid 2 is rebuilt from the refreshed current row.
                 FillGrid1()
             End If
