@@ -253,7 +253,7 @@ Partial Public Class frmPivotWiz
         Do While rr <= LastRow And CopyAllowed
             Str1 = xl.ActiveSheet.Cells(rr, PivotCol2).Text.Trim.ToUpper
             ' Text starting with a NUL character is treated as blank.
-            bBlank = String.IsNullOrEmpty(Str1) OrElse Str1(0) = ChrW(0)
+            bBlank = String.IsNullOrEmpty(Str1) OrElse Str1(0) = ControlChars.NullChar
             If bBlank Then
                 Str1 = ""
             Else

@@ -295,9 +295,8 @@ Partial Public Class frmPivotWiz
     End Sub
 
     Private Sub AxSpreadsheet1_KeyUpEvent(ByVal sender As System.Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyUpEvent) Handles AxSpreadsheet1.KeyUpEvent
-        ' shift = 2 is the Ctrl modifier and 70 is the F key, so Ctrl+F opens the find window on
-        ' this sheet.
-        If e.shift = 2 And e.keyCode = 70 Then
+        ' shift = 2 is the Ctrl modifier, so Ctrl+F opens the find window on this sheet.
+        If e.shift = 2 And e.keyCode = Keys.F Then
             frmFind.xlo = AxSpreadsheet1
             frmFind.oSource = Me
             frmFind.What = AxSpreadsheet1.ActiveCell.Text
