@@ -70,11 +70,11 @@ Partial Public Class frmPivotWiz
     End Sub
 
     Private Sub SelectFilterColumn(ByRef cbx As CheckedListBox, ByRef ValList() As Collection, ByVal c As Integer)
-        Dim L1 As Integer
+        Dim i As Integer
 
         cbx.Items.Clear()
-        For L1 = 1 To ValList(c).Count
-            cbx.Items.Add(ValList(c).Item(L1).val, ValList(c).Item(L1).checked)
+        For i = 1 To ValList(c).Count
+            cbx.Items.Add(ValList(c).Item(i).val, ValList(c).Item(i).checked)
         Next
     End Sub
 
@@ -196,18 +196,18 @@ Partial Public Class frmPivotWiz
     End Sub
 
     Private Sub cbxFilter1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbxFilter1.SelectedIndexChanged
-        Dim L1 As Integer
+        Dim iCBIdx As Integer
         Dim i As Integer
 
         'get selected column index
         lvValues1.Items.Clear()
         ' The combo index is 0-based and ValList1 is 1-based.
-        L1 = cbxFilter1.SelectedIndex + 1
-        For i = 1 To ValList1(L1).Count
+        iCBIdx = cbxFilter1.SelectedIndex + 1
+        For i = 1 To ValList1(iCBIdx).Count
             Dim l As ListViewItem
-            l = lvValues1.Items.Add(ValList1(L1).Item(i).val)
-            l.Checked = ValList1(L1).Item(i).checked
-            l.BackColor = ValList1(L1).Item(i).clr
+            l = lvValues1.Items.Add(ValList1(iCBIdx).Item(i).val)
+            l.Checked = ValList1(iCBIdx).Item(i).checked
+            l.BackColor = ValList1(iCBIdx).Item(i).clr
         Next
     End Sub
 
